@@ -52,6 +52,6 @@ Public Class GetOrderResponse
 	''' Gets or sets the Result Code for the operation.
 	''' </summary>
 	<System.Xml.Serialization.XmlElement(Order:=0)> _
-	Public Property Result As DrataLin.ResultCode
+	Public Property Result As ResultCode
 
 End Class

@@ -113,7 +113,7 @@ Public Class GetSessionSeatDataResponse
 	''' Gets or sets the Result Code for the operation.
 	''' </summary>
 	<System.Xml.Serialization.XmlElement(Order:=0)> _
-	Public Property Result As DrataLin.ResultCode
+	Public Property Result As ResultCode
 
 	''' <summary>
 	''' Gets or set the current order object for the current user session.

@@ -37,7 +37,7 @@ Public Interface ITabService
     ''' </summary>
     <WebMethod(MessageName:="CreateTab")> _
     <SoapDocumentMethod(Action:="http://ticketing.example/services/DrataLin.ServiceContracts/1/CreateTab", ParameterStyle:=SoapParameterStyle.Bare)> _
-    Function CreateTab(<XmlElement("CreateTabRequest")> ByVal request As DataTypes.CreateTabRequest) As CreateTabResponse
+    Function CreateTab(<XmlElement("CreateTabRequest")> ByVal request As CreateTabRequest) As CreateTabResponse
 
     ''' <summary>
     ''' The XmlElement name "UpdateTabRequest" is the body element callers must send, and the
@@ -45,5 +45,5 @@ Public Interface ITabService
     ''' </summary>
     <WebMethod(MessageName:="UpdateTab")> _
     <SoapDocumentMethod(Action:="http://ticketing.example/services/DrataLin.ServiceContracts/1/UpdateTab", ParameterStyle:=SoapParameterStyle.Bare)> _
-    Function UpdateTab(<XmlElement("UpdateTabRequest")> ByVal request As DataTypes.UpdateTabRequest) As UpdateTabResponse
+    Function UpdateTab(<XmlElement("UpdateTabRequest")> ByVal request As UpdateTabRequest) As UpdateTabResponse
 End Interface

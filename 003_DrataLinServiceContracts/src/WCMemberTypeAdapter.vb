@@ -223,6 +223,77 @@ Public Class WcMemberTypeAdapter
         End With
         Return wcMember
     End Function
+    ''' <summary>
+    ''' The reverse of SVCMemberToWCMember. Balances and expiry points are carried only when
+    ''' includeBalances is True.
+    ''' </summary>
+    Public Shared Function WCMemberToSvcMember(ByVal wcMember As Calrevel.Loyalty.Interpreter.LoyaltyMember, ByVal includeBalances As Boolean) As LoyaltyMember
+        Dim svcMember As New LoyaltyMember
+        With svcMember
+            .CardNumber = wcMember.CardNumber
+            .Pin = wcMember.Pin
+            .Email = wcMember.Email
+            .FirstName = wcMember.FirstName
+            .LastName = wcMember.LastName
+            .FullName = wcMember.FullName
+            .MemberId = wcMember.MemberID
+            .MobilePhone = wcMember.MobilePhone
+            .HomePhone = wcMember.HomePhone
+            .Address1 = wcMember.Address1
+            .City = wcMember.City
+            .ClubID = wcMember.ClubID
+            .DateOfBirth = wcMember.DateOfBirth
+            .EducationLevel = wcMember.EducationLevel
+            .Gender = wcMember.Gender
+            .HouseholdIncome = wcMember.HouseholdIncome
+            .MiddleName = wcMember.MiddleName
+            .Password = wcMember.Password
+            .PersonsInHousehold = wcMember.PersonsInHousehold
+            .SendNewsletter = wcMember.SendNewsletter
+            .State = wcMember.State
+            .Status = wcMember.Status
+            .Suburb = wcMember.Suburb
+            .UserName = wcMember.UserName
+            .ZipCode = wcMember.ZipCode
+            .PickupComplex = wcMember.PickupComplex
+            .PreferredComplex = wcMember.PreferredComplex
+            .WishToReceiveSMS = wcMember.WishToReceiveSMS
+            .ContactByThirdParty = wcMember.ContactByThirdParty
+
+            .ClubName = wcMember.ClubName
+            .ExpiryDate = wcMember.ExpiryDate
+
+            .WorkZipCode = wcMember.WorkZipCode
+            .GiftCard = wcMember.GiftCard
+            .GiftCardBalance = wcMember.GiftCardBalance
+            Integer.TryParse(wcMember.OccupationId, .Occupation)
+            .MaritalStatus = wcMember.MaritalStatus
+            .MailingFrequency = wcMember.MailingFrequency
+
+            .MemberItemId = wcMember.MemberItemId
+            .MemberLevelId = wcMember.MemberLevelId
+            .MemberLevelName = wcMember.MemberLevelName
+            .ExternalID = wcMember.ExternalID
+            .NationalID = wcMember.NationalID
+
+            If wcMember.PushToken IsNot Nothing Then
+                .PushNotificationSubscription = New PushNotifications.PushNotificationSubscription With {.PushToken = wcMember.PushToken, .Platform = wcMember.PushPlatform}
+            End If
+            .IsAnonymous = wcMember.IsAnonymous
+
+            .PreferredComplexList = wcMember.PreferredComplexList.Select(Function(p) CInt(p.ComplexID)).ToList()
+            .PreferenceList = wcMember.PreferenceList.Select(Function(f) CInt(f.FavouriteID)).ToList()
+            .PreferredGenres = wcMember.GenreList.Select(Function(f) CInt(f.FavouriteID)).ToList()
+            .Memberships = wcMember.Memberships.Select(AddressOf WCMembershipToSvcMembership).ToArray()
+            .CardList = wcMember.CardList.Select(Function(c) c.CardNumber).ToList()
+
+            If includeBalances Then
+                .BalanceList = wcMember.BalanceList.Select(AddressOf WCMemberBalanceToSvcMemberBalance).ToArray()
+                .ExpiryPointsList = wcMember.ExpiryPointsList.Select(AddressOf WcExpiryPointsToSvcExpiryPoints).ToArray()
+            End If
+        End With
+        Return svcMember
+    End Function
     Private Shared Function WcExpiryPointsToSvcExpiryPoints(ByVal loyaltyExpiryPoints As Calrevel.Loyalty.Interpreter.ExpiryPoints) As ExpiryPoints
 
         AutoMapper.Mapper.CreateMap(Of Calrevel.Loyalty.Interpreter.ExpiryPoints, ExpiryPoints)()

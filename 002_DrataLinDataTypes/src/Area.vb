@@ -1,0 +1,3 @@
+Public Class Area
+
+End Class

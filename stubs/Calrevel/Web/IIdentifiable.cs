@@ -1,0 +1,8 @@
+// Stand-in for the maker's web library (Calrevel.Web), which is not in this repository.
+namespace Calrevel.Web.Domain
+{
+    public interface IIdentifiable
+    {
+        string ID { get; }
+    }
+}
