@@ -32,6 +32,10 @@ namespace DrataLinServer
 
         partial void RegisterLoyalty();
 
+        /// <summary>Called when the order of a user session is completed, so that the loyalty part
+        /// can carry out what was set to happen on completion.</summary>
+        partial void OnOrderCompleted(string userSessionId);
+
         /// <summary>Adds a handler for "METHOD path" (method upper case, path without the prefix and
         /// without a leading slash). A path ending in "/" matches every path that starts with it.</summary>
         private void Route(string method, string path, Func<Call, object> handler) => _routes.Add(method + " " + path, handler);
