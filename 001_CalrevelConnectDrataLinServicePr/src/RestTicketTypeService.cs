@@ -1,6 +1,7 @@
 using System;
 using Calrevel.Connect.Services;
 using Calrevel.Web;
+using DrataLin.ServiceContracts;
 
 namespace Calrevel.Connect.DrataLin.ServiceProxy
 {

@@ -159,7 +159,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
                     new CompleteOrderRequest()
                     {
                        UserSessionId = userSessionId,
-                       PaymentInfo = new DrataLin.DataTypes.PaymentInfo() {PaymentValueCents = 0},
+                       PaymentInfo = new global::DrataLin.DataTypes.PaymentInfo() {PaymentValueCents = 0},
                        CustomerEmail = customerEmail,
                        CustomerName = customerName,
                        CustomerPhone = customerPhone,
