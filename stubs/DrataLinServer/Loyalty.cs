@@ -34,7 +34,8 @@ namespace DrataLinServer
             Post<SignOutMemberRequest>("member/signout", SignOutMember);
             Post<Request>("member/resetsessionexpiry", r =>
             {
-                if (SignedIn(r.UserSessionId) != null) SignIn(r.UserSessionId, SignedIn(r.UserSessionId));
+                var a = SignedIn(r.UserSessionId);
+                if (a != null) SignIn(r.UserSessionId, a);
                 return "";
             });
             Post<SetMemberToActivateOnCompleteRequest>("member/activateoncomplete", SetMemberToActivateOnComplete);
