@@ -321,7 +321,7 @@ namespace DrataLinServer
         private object NowShowing(Call call)
         {
             var group = call.Query["siteGroupId"];
-            if (group != null && (group.Length < 2 || group[0] != '\'' || group[group.Length - 1] != '\''))
+            if (group != null && (group.Length < 2 || group[0] != '\'' || group[group.Length - 1] != '\'' || group.Substring(1, group.Length - 2).Replace("''", "").Contains("'")))
                 throw new FormatException("siteGroupId must be a string literal");
             group = group?.Substring(1, group.Length - 2).Replace("''", "'");
             XNamespace atom = "http://www.w3.org/2005/Atom", d = "http://schemas.microsoft.com/ado/2007/08/dataservices", m = d.NamespaceName + "/metadata";
