@@ -1,5 +1,5 @@
 // The start: does the host's part (the AutoMapper profile, the JSON client, the host services and
-// the proxies against the server's base address) and runs one short ticket order.
+// the proxies against the server's base address) and runs one short ticket order and one loyalty sign-in.
 using System;
 using System.Linq;
 using AutoMapper;
@@ -46,6 +46,17 @@ namespace Example
             var booking = bookingService.GetSingleBooking(completed.CalrevelTransNumber, completed.CinemaID).Booking;
             Console.WriteLine($"Booking {booking.BookingId} at {booking.CinemaName}: {booking.Tickets.Count} x {booking.Tickets[0].Description} for " +
                               $"{booking.Tickets[0].MovieName} on {booking.Tickets[0].SessionDateTime:g}, {booking.TotalValueCents} cents");
+
+            var loyaltyService = new RestLoyaltyService(new Uri(baseUri, "loyalty/"), jsonWebClient, new ConfigurationService(), new ClientApplicationIdentifiers("EXAMPLE", "WWW"),
+                new Repository<Calrevel.Connect.Services.Club>(), new UserLanguageService(), new Logger());
+            var username = "guest" + DateTime.Now.Ticks;
+            var created = loyaltyService.CreateMember(userSession.GetUserSessionId(), new Calrevel.Loyalty.Interpreter.LoyaltyMember { UserName = username, Password = "guest-pw", Email = username + "@example.com", FullName = "Guest" });
+            Console.WriteLine($"Member created: {created.Success}, member {created.LoyaltyMember?.MemberID}");
+            var signInSession = Guid.NewGuid().ToString("N");
+            var signedIn = loyaltyService.Validate(new Calrevel.Connect.Services.LoyaltyValidateParameters { UserSessionId = signInSession, Username = username, MemberPassword = "guest-pw" });
+            Console.WriteLine($"Signed in: {signedIn.Success}, session until {signedIn.LoyaltyMemberSessionExpiry:g}");
+            var member = loyaltyService.GetMember(signInSession).LoyaltyMember;
+            Console.WriteLine($"Member read back: {member.MemberID} {member.UserName} <{member.Email}>");
         }
     }
 }
