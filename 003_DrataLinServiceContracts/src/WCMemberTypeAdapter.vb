@@ -225,7 +225,7 @@ Public Class WcMemberTypeAdapter
     End Function
     ''' <summary>
     ''' The reverse of SVCMemberToWCMember. Balances and expiry points are carried only when
-    ''' includeBalances is True.
+    ''' includeBalances is True. A default date of birth, the engine's unset one, comes back unset.
     ''' </summary>
     Public Shared Function WCMemberToSvcMember(ByVal wcMember As Calrevel.Loyalty.Interpreter.LoyaltyMember, ByVal includeBalances As Boolean) As LoyaltyMember
         Dim svcMember As New LoyaltyMember
@@ -242,7 +242,7 @@ Public Class WcMemberTypeAdapter
             .Address1 = wcMember.Address1
             .City = wcMember.City
             .ClubID = wcMember.ClubID
-            .DateOfBirth = wcMember.DateOfBirth
+            If wcMember.DateOfBirth <> Date.MinValue Then .DateOfBirth = wcMember.DateOfBirth
             .EducationLevel = wcMember.EducationLevel
             .Gender = wcMember.Gender
             .HouseholdIncome = wcMember.HouseholdIncome

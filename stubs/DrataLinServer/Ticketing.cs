@@ -1,9 +1,13 @@
 // Stand-in for the ticketing server's ticketing, booking, transaction and data services and its
 // now-showing OData feed: orders per user session, bookings, gift cards, concessions, sessions.
 using System;
+using System.Collections;
 using System.Collections.Generic;
+using System.Collections.Specialized;
 using System.Globalization;
 using System.Linq;
+using System.Reflection;
+using System.Text.RegularExpressions;
 using System.Xml.Linq;
 using DrataLin.DataTypes;
 using DrataLin.DataTypes.DataRepository;
@@ -292,6 +296,14 @@ namespace DrataLinServer
                         Payments = (b.Payments ?? new List<BookingPayment>()).Select(p => new TransactionPayment
                         {
                             Type = p.CardType, DateTime = b.BookingDate, CardNumber = p.MaskedCardNumber, BankReference = p.BankReference, AmountInCents = p.BillingValueCents
+                        }).ToArray(),
+                        Tickets = (b.Tickets ?? new List<BookingTicket>()).Select(t => new TransactionTicket
+                        {
+                            FilmTitle = t.MovieName, DateTime = t.SessionDateTime, Type = t.Description, AmountInCents = t.PriceInCents
+                        }).ToArray(),
+                        Concessions = (b.Concessions ?? new List<BookingConcession>()).Select(c => new TransactionConcession
+                        {
+                            Item = c.Description, Quantity = c.QuantityBooked, AmountInCents = c.PriceInCents * c.QuantityBooked
                         }).ToArray()
                     }).ToArray()
             };
@@ -317,7 +329,8 @@ namespace DrataLinServer
                    ?? new GetGiftCardBalanceResponse { ResponseCode = (int)ResultCode.InvalidRequestData, CardNumber = number };
         }
 
-        /// <summary>An Atom feed of the sessions still to come, of the cinemas in the site group given as a quoted literal.</summary>
+        /// <summary>An Atom feed of the sessions still to come, of the cinemas in the site group given as a quoted literal,
+        /// then composed by $filter, $orderby and $top.</summary>
         private object NowShowing(Call call)
         {
             var group = call.Query["siteGroupId"];
@@ -326,8 +339,8 @@ namespace DrataLinServer
             group = group?.Substring(1, group.Length - 2).Replace("''", "'");
             XNamespace atom = "http://www.w3.org/2005/Atom", d = "http://schemas.microsoft.com/ado/2007/08/dataservices", m = d.NamespaceName + "/metadata";
             var properties = typeof(SessionData).GetProperties().Where(p => p.PropertyType.IsValueType || p.PropertyType == typeof(string)).ToList();
-            var entries = State.Sessions.Where(s => s.Showtime >= DateTime.Now
-                    && (group == null || State.SiteGroupCinemaLinks.Any(l => l.SiteGroupId == group && l.CinemaId == s.CinemaId)))
+            var entries = Compose(State.Sessions.Where(s => s.Showtime >= DateTime.Now
+                    && (group == null || State.SiteGroupCinemaLinks.Any(l => l.SiteGroupId == group && l.CinemaId == s.CinemaId))), call.Query)
                 .Select(s => new XElement(atom + "entry",
                     new XElement(atom + "id", "urn:session:" + s.ID),
                     new XElement(atom + "title"), new XElement(atom + "updated", XmlDate(DateTime.Now)),
@@ -340,6 +353,38 @@ namespace DrataLinServer
                 new XElement(atom + "title", "GetNowShowingSessions"), new XElement(atom + "id", "urn:GetNowShowingSessions"),
                 new XElement(atom + "updated", XmlDate(DateTime.Now)), entries)).ToString();
         }
+
+        /// <summary>Applies the query options DataServiceContext writes for a composed query: $filter (comparisons of a
+        /// property with a literal, joined by "and"), $orderby (properties, each maybe "desc") and $top. Any other $ option fails.</summary>
+        private static IEnumerable<SessionData> Compose(IEnumerable<SessionData> sessions, NameValueCollection options)
+        {
+            var unknown = options.AllKeys.FirstOrDefault(k => k != null && k.StartsWith("$") && k != "$filter" && k != "$orderby" && k != "$top");
+            if (unknown != null) throw new NotSupportedException("Query option " + unknown + " is not supported");
+            var filter = options["$filter"];
+            foreach (var term in filter == null ? new string[0] : Regex.Split(filter, " and (?=(?:[^']*'[^']*')*[^']*$)"))
+            {
+                var match = Regex.Match(term, @"^\(*(\w+) (eq|ne|gt|ge|lt|le) (\w*'(?:[^']|'')*'|[\w.+-]+)\)*$");
+                if (!match.Success) throw new FormatException("Unsupported filter " + term);
+                var property = SessionProperty(match.Groups[1].Value);
+                var literal = match.Groups[3].Value;
+                var value = Convert.ChangeType(literal.EndsWith("'") ? literal.Substring(literal.IndexOf('\'') + 1, literal.Length - literal.IndexOf('\'') - 2).Replace("''", "'")
+                    : literal.TrimEnd('L', 'M', 'D', 'F', 'l', 'm', 'd', 'f'), Nullable.GetUnderlyingType(property.PropertyType) ?? property.PropertyType, CultureInfo.InvariantCulture);
+                var op = match.Groups[2].Value;
+                sessions = sessions.Where(s => Math.Sign(Comparer.Default.Compare(property.GetValue(s), value)) is var c
+                    && (op == "eq" ? c == 0 : op == "ne" ? c != 0 : op == "gt" ? c > 0 : op == "ge" ? c >= 0 : op == "lt" ? c < 0 : c <= 0));
+            }
+            // OrderBy is stable, so sorting by the last key first leaves the first key deciding.
+            foreach (var key in (options["$orderby"] ?? "").Split(',').Where(k => k.Trim() != "").Reverse())
+            {
+                var parts = key.Trim().Split(' ');
+                var property = SessionProperty(parts[0]);
+                sessions = parts.Length > 1 && parts[1] == "desc" ? sessions.OrderByDescending(property.GetValue) : sessions.OrderBy(property.GetValue);
+            }
+            return options["$top"] == null ? sessions : sessions.Take(int.Parse(options["$top"], CultureInfo.InvariantCulture));
+        }
+
+        private static PropertyInfo SessionProperty(string name) =>
+            typeof(SessionData).GetProperty(name) ?? throw new ArgumentException("Unknown session property " + name);
 
         private static string XmlDate(DateTime date) => date.ToString("yyyy-MM-ddTHH:mm:ss", CultureInfo.InvariantCulture);
 

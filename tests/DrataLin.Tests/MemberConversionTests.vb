@@ -38,6 +38,10 @@ Public Class MemberConversionTests
         Assert.Equal(0.5D, back.BalanceList.Single().RedemptionRate)
         Assert.Equal(20D, back.ExpiryPointsList.Single().PointsExpiring)
         Assert.Equal("ios", back.PushNotificationSubscription.Platform)
+
+        Dim noBirthDate = NewMember()
+        noBirthDate.DateOfBirth = Nothing
+        Assert.False(WcMemberTypeAdapter.WCMemberToSvcMember(WcMemberTypeAdapter.SVCMemberToWCMember(noBirthDate), False).DateOfBirth.HasValue)
     End Sub
 
     <Fact>

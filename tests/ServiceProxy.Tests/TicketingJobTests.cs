@@ -152,6 +152,10 @@ namespace ServiceProxy.Tests
 
             Assert.Equal((5003, 2150, "555555******4444"), (byCard.Transactions.Single().Number, byCard.Transactions[0].AmountInCents, byCard.Transactions[0].Payments[0].CardNumber));
             Assert.Equal(6800, byNumber.Transactions.Single().AmountInCents);
+            var ticket = byCard.Transactions[0].Tickets.Single();
+            Assert.Equal(("The Long Harbour", new DateTime(2035, 6, 1, 19, 30, 0), "Adult", 1500), (ticket.FilmTitle, ticket.DateTime, ticket.Type, ticket.AmountInCents));
+            var concession = byCard.Transactions[0].Concessions.Single();
+            Assert.Equal(("Popcorn", 1m, 650), (concession.Item, concession.Quantity, concession.AmountInCents));
             Assert.Contains("InvalidRequestData", FailureOf(() => transactions.Find(new FindTransactionRequest { CinemaId = "0001", FirstSixDigits = "555555" })));
         }
 
@@ -211,6 +215,8 @@ namespace ServiceProxy.Tests
             Assert.Equal(current, sessions.GetAllCurrent(new[] { new Cinema { ID = "0001" } }).Select(s => s.ID));
             Assert.Empty(sessions.GetAllCurrent(new[] { new Cinema { ID = "0002" } }));
             Assert.Equal(current, sessions.GetAllForGeneralSale().ToList().Select(s => s.ID));
+            Assert.Equal(new[] { "0001-102" }, sessions.GetAllForGeneralSale().Where(s => s.CinemaId == "0001").OrderByDescending(s => s.ID).Take(1).ToList().Select(s => s.ID));
+            Assert.Empty(sessions.GetAllForGeneralSale().Where(s => s.CinemaId == "0002").ToList());
         }
 
         [Fact]
