@@ -336,7 +336,7 @@ namespace DrataLinServer
             var group = call.Query["siteGroupId"];
             if (group != null && (group.Length < 2 || group[0] != '\'' || group[group.Length - 1] != '\'' || group.Substring(1, group.Length - 2).Replace("''", "").Contains("'")))
                 throw new FormatException("siteGroupId must be a string literal");
-            group = group?.Substring(1, group.Length - 2).Replace("''", "'");
+            group = group == null ? null : Unquoted(group);
             XNamespace atom = "http://www.w3.org/2005/Atom", d = "http://schemas.microsoft.com/ado/2007/08/dataservices", m = d.NamespaceName + "/metadata";
             var properties = typeof(SessionData).GetProperties().Where(p => p.PropertyType.IsValueType || p.PropertyType == typeof(string)).ToList();
             var entries = Compose(State.Sessions.Where(s => s.Showtime >= DateTime.Now
@@ -367,8 +367,7 @@ namespace DrataLinServer
                 if (!match.Success) throw new FormatException("Unsupported filter " + term);
                 var property = SessionProperty(match.Groups[1].Value);
                 var literal = match.Groups[3].Value;
-                var value = Convert.ChangeType(literal.EndsWith("'") ? literal.Substring(literal.IndexOf('\'') + 1, literal.Length - literal.IndexOf('\'') - 2).Replace("''", "'")
-                    : literal.TrimEnd('L', 'M', 'D', 'F', 'l', 'm', 'd', 'f'), Nullable.GetUnderlyingType(property.PropertyType) ?? property.PropertyType, CultureInfo.InvariantCulture);
+                var value = Convert.ChangeType(literal.EndsWith("'") ? Unquoted(literal) : literal.TrimEnd('L', 'M', 'D', 'F', 'l', 'm', 'd', 'f'), Nullable.GetUnderlyingType(property.PropertyType) ?? property.PropertyType, CultureInfo.InvariantCulture);
                 var op = match.Groups[2].Value;
                 sessions = sessions.Where(s => Math.Sign(Comparer.Default.Compare(property.GetValue(s), value)) is var c
                     && (op == "eq" ? c == 0 : op == "ne" ? c != 0 : op == "gt" ? c > 0 : op == "ge" ? c >= 0 : op == "lt" ? c < 0 : c <= 0));
@@ -382,6 +381,10 @@ namespace DrataLinServer
             }
             return options["$top"] == null ? sessions : sessions.Take(int.Parse(options["$top"], CultureInfo.InvariantCulture));
         }
+
+        /// <summary>The text of a quoted literal, after any type prefix such as datetime, with its doubled quotes made single.</summary>
+        private static string Unquoted(string literal) =>
+            literal.Substring(literal.IndexOf('\'') + 1, literal.Length - literal.IndexOf('\'') - 2).Replace("''", "'");
 
         private static PropertyInfo SessionProperty(string name) =>
             typeof(SessionData).GetProperty(name) ?? throw new ArgumentException("Unknown session property " + name);
