@@ -23,9 +23,9 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
         public GiftCardBalanceResponse GetGiftCardBalance(GiftCardDetails giftCardDetails)
         {
-            // The card number is placed into the path without escaping, so characters such as "/"
-            // or "?" would change the address being requested.
-            var requestUri = new Uri(_restDataSvcUri, string.Format("gift-cards/balance/{0}", giftCardDetails.CardNumber));
+            // The card number is escaped as one path segment, so characters such as "/" or "?"
+            // stay part of the number.
+            var requestUri = new Uri(_restDataSvcUri, string.Format("gift-cards/balance/{0}", Uri.EscapeDataString(giftCardDetails.CardNumber)));
 
             var result = _jsonWebClient.MakeServiceGetRequest<GetGiftCardBalanceResponse>(requestUri.ToString());
 

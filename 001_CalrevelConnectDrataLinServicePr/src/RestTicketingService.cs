@@ -117,7 +117,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
           // 1 is treated as failure here; every other code returns normally.
           if (response.ResponseCode == 1)
           {
-              throw new WebClientServiceFailedMethodException(RestTicketingUri.CompleteOrder, response.ResponseCode);
+              throw new WebClientServiceFailedMethodException(RestTicketingUri.OrderPayment, response.ResponseCode);
           }
 
           return response;
@@ -164,7 +164,8 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
                        CustomerName = customerName,
                        CustomerPhone = customerPhone,
                        CustomerZipCode = customerZipCode,
-                       UseAlternateLanguage = useAlternateLang
+                       UseAlternateLanguage = useAlternateLang,
+                       CustomerLanguageTag = userLanguage
                     });
 
                 if (response.Result != ResultCode.Success)

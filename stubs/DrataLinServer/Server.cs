@@ -111,7 +111,7 @@ namespace DrataLinServer
         public Call(HttpListenerRequest request)
         {
             Method = request.HttpMethod.ToUpperInvariant();
-            Path = request.Url.AbsolutePath.TrimStart('/');
+            Path = request.RawUrl.Split('?')[0].TrimStart('/');
             Query = request.QueryString;
             using (var reader = new StreamReader(request.InputStream, Encoding.UTF8)) Body = reader.ReadToEnd();
         }

@@ -179,6 +179,8 @@ namespace ServiceProxy.Tests
 
             Assert.Equal((true, "6001000011112222", 4250L, new DateTime(2030, 12, 31)), (known.Succeeded, known.CardNumber, known.BalanceInCents, known.CardExpiry.Value));
             Assert.False(unknown.Succeeded);
+            var typed = service.GetGiftCardBalance(new GiftCardDetails { CardNumber = "6001000011112222?" });
+            Assert.Equal((false, "6001000011112222?"), (typed.Succeeded, typed.CardNumber));
         }
 
         [Fact]
