@@ -21,6 +21,7 @@ Public Class PaymentInfo
 		PaymentErrorCode = ""
 		PaymentErrorDescription = ""
 		PaymentStatus = ""
+		BankReference = ""
 		CardHash = ""
 	End Sub
 

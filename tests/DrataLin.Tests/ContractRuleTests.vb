@@ -159,5 +159,8 @@ Public Class ContractRuleTests
             .TicketDiscounts = New List(Of TicketDiscountApplied) From {New TicketDiscountApplied With {.ItemId = 3, .DiscountCode = "D", .PackageId = 8}}}, xml)
         Assert.Equal(8, discounts.TicketDiscounts.Single().PackageId)
         Assert.True(discounts.IsValid())
+
+        RoundTrip(New PaymentInfo, xml)
+        Assert.Contains("<BankReference />", xml)
     End Sub
 End Class
