@@ -36,7 +36,9 @@ Public Class GetCinemaListRequest
             Return m_IncludeGiftStores
         End Get
         Set(ByVal value As String)
-            m_IncludeGiftStores = value
+            ' An empty or non-boolean value keeps the default instead of failing the request.
+            Dim include As Boolean
+            If Boolean.TryParse(value, include) OrElse IsNumeric(value) Then m_IncludeGiftStores = value
         End Set
     End Property
 

@@ -36,7 +36,7 @@ Public Class FindTransactionRequest
             Dim dt As Date
             ' TryParseExact returns False on Nothing, empty or malformed text, so this yields
             ' Nothing instead of throwing.
-            If Date.TryParseExact(StartDate, DateFormat, CultureInfo.CurrentCulture, DateTimeStyles.None, dt) Then Return dt
+            If Date.TryParseExact(StartDate, DateFormat, CultureInfo.InvariantCulture, DateTimeStyles.None, dt) Then Return dt
             Return Nothing
         End Get
     End Property
@@ -44,7 +44,7 @@ Public Class FindTransactionRequest
     Public ReadOnly Property EndDateParsed As Date?
         Get
             Dim dt As Date
-            If Date.TryParseExact(EndDate, DateFormat, CultureInfo.CurrentCulture, DateTimeStyles.None, dt) Then Return dt
+            If Date.TryParseExact(EndDate, DateFormat, CultureInfo.InvariantCulture, DateTimeStyles.None, dt) Then Return dt
             Return Nothing
         End Get
     End Property
