@@ -56,7 +56,7 @@ Public Class Concession
     Public ReadOnly Property IsParentSaleChildItem As Boolean
         Get
             If ParentSaleItem Is Nothing Then Return False
-            Return If(String.IsNullOrEmpty(ParentSaleItem.ItemId), False, True)
+            Return Not String.IsNullOrEmpty(ParentSaleItem.ItemId)
         End Get
     End Property
 

@@ -72,7 +72,7 @@ Public Class TicketType
     ''' </summary>
     Public ReadOnly Property IsSeasonPassTicketType As Boolean
         Get
-            Return If(Me.PromotionTicketTypeId IsNot Nothing AndAlso Me.PromotionInstanceGroupNumber IsNot Nothing, True, False)
+            Return Me.PromotionTicketTypeId IsNot Nothing AndAlso Me.PromotionInstanceGroupNumber IsNot Nothing
         End Get
     End Property
 
@@ -82,7 +82,7 @@ Public Class TicketType
     ''' </summary>
     Public ReadOnly Property IsThirdPartyMemberTicket As Boolean
         Get
-            Return If(Me.ThirdPartyMemberScheme Is Nothing OrElse String.IsNullOrWhiteSpace(Me.ThirdPartyMemberScheme.MemberCard), False, True)
+            Return Me.ThirdPartyMemberScheme IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(Me.ThirdPartyMemberScheme.MemberCard)
         End Get
     End Property
 
