@@ -167,7 +167,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
                 userSession
                 , loyaltyMemberForRenewal.FullName
                 , loyaltyMemberForRenewal.Email
-                , (loyaltyMemberForRenewal.HomePhone ?? loyaltyMemberForRenewal.MobilePhone)
+                , loyaltyMemberForRenewal.HomePhone ?? loyaltyMemberForRenewal.MobilePhone
                 , loyaltyMemberForRenewal.ZipCode
                 , altLang
                 , null

@@ -571,7 +571,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 			var endpoint = _loyaltySvcUri + RestLoyaltyUri.RespondToMessage;
 			var response = _jsonWebClient.MakeServiceRequest<LoyaltyContract.Response>(endpoint, request);
 
-			var result = new Calrevel.Connect.Services.LoyaltyResult { Success = false };
+			var result = new LoyaltyResult { Success = false };
 
 			// Unlike most methods here, a null response is treated as a failed result rather than
 			// an exception.
@@ -592,7 +592,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
             {
                 UserSessionId = userSessionId,
                 MovieId = movieId,
-                MovieRating = (movieRating.HasValue) ? (int?)movieRating.Value : null,
+                MovieRating = movieRating,
                 FacebookLiked = facebookLike,
                 Tweeted = twitterTweet
             };
@@ -602,7 +602,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
             // Success starts true and is cleared only on a null or non-OK response, which is also
             // logged.
-            var result = new Calrevel.Connect.Services.LoyaltyResult { Success = true };
+            var result = new LoyaltyResult { Success = true };
 
             if (response == null || response.Result != LoyaltyContract.ResultCode.OK)
             {

@@ -31,7 +31,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
                              string.Format(
                                  "cinemas/{0}/sessions/{1}/tickets?salesChannelFilter={2}&userSessionId={3}&overrideSalesChannelWithIni=false",
                                  cinemaId, sessionId, salesChannel, userSessionId));
-           return (_jsonWebClient.MakeServiceGetRequest<GetTicketTypesResponse>(url.ToString()));
+           return _jsonWebClient.MakeServiceGetRequest<GetTicketTypesResponse>(url.ToString());
        }
 
    }

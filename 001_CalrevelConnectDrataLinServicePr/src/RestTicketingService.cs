@@ -61,7 +61,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
        public GetOrderResponse GetOrder(GetOrderRequest request)
        {
            GetOrderResponse response = MakeTicketRequest<GetOrderResponse>(RestTicketingUri.GetOrder,
-                                                             (GetOrderRequest)request);
+                                                             request);
 
            if (response.Result != ResultCode.Success)
            {

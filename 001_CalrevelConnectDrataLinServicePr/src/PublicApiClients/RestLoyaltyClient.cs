@@ -155,7 +155,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             serviceRequest.IsAltLang = _userLanguageService.GetUserLanguageContext().IsAlternateLanguage;
 
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.SendLoyaltyActivationCodeResponse>(apiUri.ToString(), serviceRequest);
-            var loyaltyResponse = AutoMapper.Mapper.Map<global::DrataLin.ServiceContracts.SendLoyaltyActivationCodeResponse, SendLoyaltyActivationCodeResponse>(response, new SendLoyaltyActivationCodeResponse());
+            var loyaltyResponse = Mapper.Map<global::DrataLin.ServiceContracts.SendLoyaltyActivationCodeResponse, SendLoyaltyActivationCodeResponse>(response, new SendLoyaltyActivationCodeResponse());
 
             return loyaltyResponse;
         }
@@ -166,7 +166,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
         public void SignOutMember(LoyaltySignOutRequest request)
         {
             var apiUri = new Uri(_restLoyaltyServiceUri, "member/signout");
-            var serviceRequest = AutoMapper.Mapper.Map<Connect.Services.Requests.LoyaltyAccount.LoyaltySignOutRequest, global::DrataLin.ServiceContracts.Loyalty.SignOutMemberRequest>(request, new global::DrataLin.ServiceContracts.Loyalty.SignOutMemberRequest());
+            var serviceRequest = Mapper.Map<Connect.Services.Requests.LoyaltyAccount.LoyaltySignOutRequest, global::DrataLin.ServiceContracts.Loyalty.SignOutMemberRequest>(request, new global::DrataLin.ServiceContracts.Loyalty.SignOutMemberRequest());
             MapClientIdentifiers(serviceRequest);
 
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.Loyalty.SignOutMemberResponse>(apiUri.ToString(), serviceRequest);
@@ -174,7 +174,6 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             // cause has to be found in the server log.
             if (response.ResponseCode != 0)
                 throw new Exception("Failed to sign-out of loyalty, check server log for error");
-            return;
         }
 
         /// <summary>
