@@ -37,8 +37,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
             var bookings = response.SingleBookingMatch != null
                                ? new List<Booking> { response.SingleBookingMatch }
                                : response.BookingSearchResults ?? new List<Booking>();
-            var purchases = bookings.Select(Map).ToArray();
-            return purchases;
+            return bookings.Select(Map).ToArray();
         }
 
         /// <summary>

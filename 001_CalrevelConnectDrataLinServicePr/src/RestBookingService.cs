@@ -25,13 +25,11 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
         /// </summary>
         public GetSingleBookingResponse GetSingleBooking(string transactionId, string cinemaId)
         {
-            var response = MakeBookingRequest<GetSingleBookingResponse>(RestBookingUri.GetSingleBooking, new GetSingleBookingRequest()
+            return MakeBookingRequest<GetSingleBookingResponse>(RestBookingUri.GetSingleBooking, new GetSingleBookingRequest()
                                                                         {
                                                                             CalrevelTransNumber = transactionId,
                                                                             CinemaId = cinemaId
                                                                         });
-
-            return response;
         }
         
         public GetBookingsResponse GetBookings(string memberId, bool omitSessionDateFilter = false)
@@ -50,8 +48,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
                 getBookingsRequest.AllBookingsFromSessionDate = true;   
             }
 
-            var response = MakeBookingRequest<GetBookingsResponse>(RestBookingUri.GetBookings, getBookingsRequest);
-            return response;
+            return MakeBookingRequest<GetBookingsResponse>(RestBookingUri.GetBookings, getBookingsRequest);
         }
 
         public GetSingleBookingResponse GetSingleBooking(GetSingleBookingRequest request)
@@ -68,15 +65,13 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
         public RefundBookingResponse RefundBooking(RefundBookingRequest request)
         {
-           var response = MakeBookingRequest<RefundBookingResponse>(RestBookingUri.RefundBooking, request);
-           return response;
+           return MakeBookingRequest<RefundBookingResponse>(RestBookingUri.RefundBooking, request);
         }
         private T MakeBookingRequest<T>(string uri, object request)
         {
             // Plain concatenation with no separator is added here, so _bookingSvcUri must end with
             // "/" for these paths to form valid addresses.
-            var response = _jsonWebClient.MakeServiceRequest<T>(_bookingSvcUri + uri, request);
-            return response;
+            return _jsonWebClient.MakeServiceRequest<T>(_bookingSvcUri + uri, request);
         }
 
         private static class RestBookingUri

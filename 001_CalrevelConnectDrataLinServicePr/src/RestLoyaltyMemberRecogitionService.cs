@@ -28,17 +28,13 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
             var loyaltyItems = _restLoyaltyService.GetMemberItemList(_userSessionService.GetUserSessionId());
             // OfType filters lazily and silently drops items of other types. An empty list gives
             // an empty result.
-            var loyaltyConcessions = loyaltyItems.OfType<Concession>();
-
-            return loyaltyConcessions;
+            return loyaltyItems.OfType<Concession>();
         }
 
         public IEnumerable<Discount> GetMemberDiscountRecognitions(LoyaltyMember loyaltyMember)
         {
             var loyaltyItems = _restLoyaltyService.GetMemberItemList(_userSessionService.GetUserSessionId());
-            var discounts = loyaltyItems.OfType<Discount>();
-
-            return discounts;
+            return loyaltyItems.OfType<Discount>();
         }
     }
 }

@@ -70,9 +70,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
             var userSessionId = _userSessionService.GetUserSessionId();
 
             var response = _restLoyaltyService.SetMemberToActivateOnOrderComplete(userSessionId, member);
-            var result = AutoMapper.Mapper.Map<SetMemberToActivateOnOrderCompleteResult>(response);
-
-            return result;
+            return AutoMapper.Mapper.Map<SetMemberToActivateOnOrderCompleteResult>(response);
         }
 
         /// <summary>

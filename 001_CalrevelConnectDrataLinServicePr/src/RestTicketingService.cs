@@ -38,9 +38,8 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
        /// </summary>
        public AddTicketsResponse AddTickets(AddTicketsRequest request)
       {
-         AddTicketsResponse response = MakeTicketRequest<AddTicketsResponse>(RestTicketingUri.AddTickets,
+         return MakeTicketRequest<AddTicketsResponse>(RestTicketingUri.AddTickets,
             request);
-         return response;
       }
 
       public RemoveTicketsResponse RemoveTickets(RemoveTicketsRequest request)
@@ -90,9 +89,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
       /// </summary>
       public SetSelectedSeatsResponse TrySetSelectedSeats(SetSelectedSeatsRequest request)
       {
-         var response = MakeTicketRequest<SetSelectedSeatsResponse>(RestTicketingUri.SetSelectedSeats, request);
-
-         return response;
+         return MakeTicketRequest<SetSelectedSeatsResponse>(RestTicketingUri.SetSelectedSeats, request);
       }
 
       public CompleteOrderResponse CompleteOrder(CompleteOrderRequest request)

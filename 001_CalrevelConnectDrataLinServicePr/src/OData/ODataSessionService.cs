@@ -28,8 +28,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.OData
         public IEnumerable<Session> GetAllCurrent(string siteGroupId)
         {
             var query = _dataServiceContext.CreateQuery<Session>("GetNowShowingSessions");
-            query = FilterBySiteGroup(siteGroupId, query);
-            return query;
+            return FilterBySiteGroup(siteGroupId, query);
         }
 
         /// <summary>

@@ -36,9 +36,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
 
             // Select is deferred. Mapping happens each time the result is enumerated, and a null
             // ConcessionItems list throws only at that point, not here.
-            var concessions = concessionsResult.ConcessionItems.Select(c => Mapper.Map<global::DrataLin.ServiceContracts.OData.ConcessionItem, ConcessionItem>(c, new ConcessionItem()));
-
-            return concessions;
+            return concessionsResult.ConcessionItems.Select(c => Mapper.Map<global::DrataLin.ServiceContracts.OData.ConcessionItem, ConcessionItem>(c, new ConcessionItem()));
         }
 
         public IEnumerable<ConcessionPrintStream> GetConcessionPrintStreams(string cinemaId, int calrevelTransId, string itemCode, int sequenceNumber, string userSessionId)
@@ -54,9 +52,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
 
             var printStreams = _jsonWebClient.MakeServiceGetRequest<GetConcessionPrintStreamsResponse>(uri.ToString());
             // Deferred as above. Callers that enumerate more than once repeat the mapping work.
-            var connectPrintStreams = printStreams.ConcessionPrintStreams.Select(c => Mapper.Map<global::DrataLin.ServiceContracts.ConcessionPrintStream, ConcessionPrintStream>(c, new ConcessionPrintStream()));
-
-            return connectPrintStreams;
+            return printStreams.ConcessionPrintStreams.Select(c => Mapper.Map<global::DrataLin.ServiceContracts.ConcessionPrintStream, ConcessionPrintStream>(c, new ConcessionPrintStream()));
 
         }
     }

@@ -58,9 +58,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.InitiatePasswordResetResponse>(apiUri.ToString(), serviceRequest);
             // The service result code is carried back to the caller through mapping, not checked
             // here, so callers must inspect it themselves.
-            var loyaltyResponse = Mapper.Map<global::DrataLin.ServiceContracts.InitiatePasswordResetResponse, InitiatePasswordResetResponse>(response, new InitiatePasswordResetResponse());
-
-            return loyaltyResponse;
+            return Mapper.Map<global::DrataLin.ServiceContracts.InitiatePasswordResetResponse, InitiatePasswordResetResponse>(response, new InitiatePasswordResetResponse());
         }
 
         public ValidatePasswordResetCodeResponse ValidatePasswordResetCode(ValidatePasswordResetCodeRequest request)
@@ -70,9 +68,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             MapClientIdentifiers(serviceRequest);
 
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.ValidatePasswordResetCodeResponse>(apiUri.ToString(), serviceRequest);
-            var loyaltyResponse = Mapper.Map<global::DrataLin.ServiceContracts.ValidatePasswordResetCodeResponse, ValidatePasswordResetCodeResponse>(response, new ValidatePasswordResetCodeResponse());
-
-            return loyaltyResponse;
+            return Mapper.Map<global::DrataLin.ServiceContracts.ValidatePasswordResetCodeResponse, ValidatePasswordResetCodeResponse>(response, new ValidatePasswordResetCodeResponse());
         }
 
         public CompletePasswordResetResponse CompletePasswordReset(CompletePasswordResetRequest request)
@@ -82,9 +78,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             MapClientIdentifiers(serviceRequest);
 
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.CompletePasswordResetResponse>(apiUri.ToString(), serviceRequest);
-            var loyaltyResponse = Mapper.Map<global::DrataLin.ServiceContracts.CompletePasswordResetResponse, CompletePasswordResetResponse>(response, new CompletePasswordResetResponse());
-
-            return loyaltyResponse;
+            return Mapper.Map<global::DrataLin.ServiceContracts.CompletePasswordResetResponse, CompletePasswordResetResponse>(response, new CompletePasswordResetResponse());
         }
 
         public GetManualRewardsForMemberResponse GetManualRewardsForMember(GetManualRewardsForMemberRequest request)
@@ -94,9 +88,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             MapClientIdentifiers(serviceRequest);
 
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.Loyalty.GetManualRewardsForMemberResponse>(apiUri.ToString(), serviceRequest);
-            var loyaltyResponse = Mapper.Map<global::DrataLin.ServiceContracts.Loyalty.GetManualRewardsForMemberResponse, GetManualRewardsForMemberResponse>(response, new GetManualRewardsForMemberResponse());
-
-            return loyaltyResponse;
+            return Mapper.Map<global::DrataLin.ServiceContracts.Loyalty.GetManualRewardsForMemberResponse, GetManualRewardsForMemberResponse>(response, new GetManualRewardsForMemberResponse());
         }
 
         public GetManualRewardResponse GetManualReward(GetManualRewardRequest request)
@@ -106,9 +98,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             MapClientIdentifiers(serviceRequest);
 
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.Loyalty.GetManualRewardResponse>(apiUri.ToString(), serviceRequest);
-            var loyaltyResponse = Mapper.Map<global::DrataLin.ServiceContracts.Loyalty.GetManualRewardResponse, GetManualRewardResponse>(response, new GetManualRewardResponse());
-
-            return loyaltyResponse;
+            return Mapper.Map<global::DrataLin.ServiceContracts.Loyalty.GetManualRewardResponse, GetManualRewardResponse>(response, new GetManualRewardResponse());
         }
 
         /// <summary>
@@ -126,9 +116,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             serviceRequest.EmailData.IsAltLang = _userLanguageService.GetUserLanguageContext().IsAlternateLanguage;
 
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.Loyalty.PurchaseManualRewardResponse>(apiUri.ToString(), serviceRequest);
-            var loyaltyResponse = Mapper.Map<global::DrataLin.ServiceContracts.Loyalty.PurchaseManualRewardResponse, PurchaseManualRewardResponse>(response, new PurchaseManualRewardResponse());
-
-            return loyaltyResponse;
+            return Mapper.Map<global::DrataLin.ServiceContracts.Loyalty.PurchaseManualRewardResponse, PurchaseManualRewardResponse>(response, new PurchaseManualRewardResponse());
         }
 
         public SendUsernameReminderResponse SendUsernameReminder(SendUsernameReminderRequest request)
@@ -141,9 +129,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             serviceRequest.IsAltLang = _userLanguageService.GetUserLanguageContext().IsAlternateLanguage;
 
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.SendUsernameReminderResponse>(apiUri.ToString(), serviceRequest);
-            var loyaltyResponse = Mapper.Map<global::DrataLin.ServiceContracts.SendUsernameReminderResponse, SendUsernameReminderResponse>(response, new SendUsernameReminderResponse());
-
-            return loyaltyResponse;
+            return Mapper.Map<global::DrataLin.ServiceContracts.SendUsernameReminderResponse, SendUsernameReminderResponse>(response, new SendUsernameReminderResponse());
         }
 
         public SendLoyaltyActivationCodeResponse SendLoyaltyActivationCode(SendLoyaltyActivationCodeRequest request)
@@ -155,9 +141,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             serviceRequest.IsAltLang = _userLanguageService.GetUserLanguageContext().IsAlternateLanguage;
 
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.SendLoyaltyActivationCodeResponse>(apiUri.ToString(), serviceRequest);
-            var loyaltyResponse = Mapper.Map<global::DrataLin.ServiceContracts.SendLoyaltyActivationCodeResponse, SendLoyaltyActivationCodeResponse>(response, new SendLoyaltyActivationCodeResponse());
-
-            return loyaltyResponse;
+            return Mapper.Map<global::DrataLin.ServiceContracts.SendLoyaltyActivationCodeResponse, SendLoyaltyActivationCodeResponse>(response, new SendLoyaltyActivationCodeResponse());
         }
 
         /// <summary>
