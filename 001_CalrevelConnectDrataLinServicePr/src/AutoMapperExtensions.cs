@@ -31,10 +31,10 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
             // pair; First throws if no such map exists.
             var sourceType = typeof(TSource);
             var destinationType = typeof(TDestination);
-            var existingMaps = Mapper.GetAllTypeMaps().First(x => x.SourceType == sourceType && x.DestinationType == destinationType);
+            var existingMap = Mapper.GetAllTypeMaps().First(x => x.SourceType == sourceType && x.DestinationType == destinationType);
             // Every destination member still without a source at this point is ignored, so members
             // configured after this call are not affected by it.
-            foreach (var property in existingMaps.GetUnmappedPropertyNames())
+            foreach (var property in existingMap.GetUnmappedPropertyNames())
             {
                 expression.ForMember(property, opt => opt.Ignore());
             }

@@ -40,7 +40,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
         public void AddLoyaltyActivateConcessionItem(ConcessionItem activateConcessionItem)
         {
-            var userSession = _userSessionService.GetUserSessionId();
+            var userSessionId = _userSessionService.GetUserSessionId();
             var giftStore = _cinemaService.GetGiftStore();
 
             var concessionToAdd = new global::DrataLin.DataTypes.Concession
@@ -54,7 +54,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
             var addConcessionsRequest = new global::DrataLin.ServiceContracts.AddConcessionsRequest
             {
-                UserSessionId = userSession,
+                UserSessionId = userSessionId,
                 OptionalClientId = _clientApplicationIdentifiers.ClientId,
                 CinemaId = giftStore.ID,
                 Concessions = new[] { concessionToAdd }
@@ -131,7 +131,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
         public void AddLoyaltyRenewalConcessionItem(ConcessionItem renewalItem, LoyaltyItem renewalRecognition)
         {
             var giftStore = _cinemaService.GetGiftStore();
-            var userSession = _userSessionService.GetUserSessionId();
+            var userSessionId = _userSessionService.GetUserSessionId();
             var clientId = _clientApplicationIdentifiers.ClientId;
 
             var concessionToAdd = new global::DrataLin.DataTypes.Concession
@@ -145,7 +145,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
             var addConcessionsRequest = new global::DrataLin.ServiceContracts.AddConcessionsRequest
             {
-                UserSessionId = userSession,
+                UserSessionId = userSessionId,
                 OptionalClientId = clientId,
                 CinemaId = giftStore.ID,
                 Concessions = new[] { concessionToAdd }
@@ -156,13 +156,13 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
         public LoyaltyAccountRenewalResult CompleteZeroValueRenewalOrder(LoyaltyMember loyaltyMemberForRenewal, string userLanguageIETFCode)
         {
-            var userSession = _userSessionService.GetUserSessionId();
+            var userSessionId = _userSessionService.GetUserSessionId();
             var altLang = _userLanguageService.IsAltLang();
 
             // Unlike activation, a failure here is not logged and no cancel is attempted. The
             // exception goes straight to the caller.
             _restTicketingService.CompleteZeroValueOrder(
-                userSession
+                userSessionId
                 , loyaltyMemberForRenewal.FullName
                 , loyaltyMemberForRenewal.Email
                 , loyaltyMemberForRenewal.HomePhone ?? loyaltyMemberForRenewal.MobilePhone
@@ -173,7 +173,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
             // Validates the member by club and member ID to pick up the state after renewal. This
             // uses the caller's IDs, not a session member lookup.
-            var validateLoyaltyMemberResult = _restLoyaltyService.Validate(LoyaltyValidateParameters.FromMemberIdFactory(userSession, loyaltyMemberForRenewal.ClubID, loyaltyMemberForRenewal.MemberID));
+            var validateLoyaltyMemberResult = _restLoyaltyService.Validate(LoyaltyValidateParameters.FromMemberIdFactory(userSessionId, loyaltyMemberForRenewal.ClubID, loyaltyMemberForRenewal.MemberID));
 
             if (!validateLoyaltyMemberResult.Success)
             {

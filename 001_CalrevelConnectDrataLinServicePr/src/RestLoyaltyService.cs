@@ -626,11 +626,11 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
             var endpoint = _loyaltySvcUri.AbsoluteUri + RestLoyaltyUri.GetMember;
 
-            var validateMemberResponse = _jsonWebClient.MakeServiceRequest<LoyaltyContract.LoyaltyResponse>(endpoint, request);
+            var getMemberResponse = _jsonWebClient.MakeServiceRequest<LoyaltyContract.LoyaltyResponse>(endpoint, request);
 
 			// This is also logged when no member is returned at all, not only when the expiry is
 			// missing.
-			if (validateMemberResponse.LoyaltyMember == null || !validateMemberResponse.LoyaltyMember.LoyaltySessionExpiry.HasValue)
+			if (getMemberResponse.LoyaltyMember == null || !getMemberResponse.LoyaltyMember.LoyaltySessionExpiry.HasValue)
 			{
 				_logger.LogMessage("Loyalty Session Expiry returned from WCWS Loyalty Get Member is null. Falling back to forms auth default 30 minutes.");
 			}
@@ -638,12 +638,12 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
             var loyaltyResult = new LoyaltyResult();
 
             // With no member, the result keeps Success false and a null member and expiry.
-            if(validateMemberResponse.LoyaltyMember != null)
+            if(getMemberResponse.LoyaltyMember != null)
             {
                 loyaltyResult.LoyaltyMember = LoyaltyContract.WcMemberTypeAdapter.SVCMemberToWCMember(
-                    validateMemberResponse.LoyaltyMember);
+                    getMemberResponse.LoyaltyMember);
 
-                loyaltyResult.LoyaltyMemberSessionExpiry = validateMemberResponse.LoyaltyMember.LoyaltySessionExpiry;
+                loyaltyResult.LoyaltyMemberSessionExpiry = getMemberResponse.LoyaltyMember.LoyaltySessionExpiry;
                 loyaltyResult.Success = true;
             }
 
