@@ -57,7 +57,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
            
            // A nonzero ResultCode is cast to the ResultCode enum and thrown with the endpoint
            // name. Codes with no enum member still cast, just without a name.
-           if(response.ResultCode != 0)
+           if(response.ResultCode != ResponseCodes.OK)
                throw new WebClientServiceFailedMethodException(RestBookingUri.GetSingleBooking, (ResultCode)response.ResultCode);
 
            return response;

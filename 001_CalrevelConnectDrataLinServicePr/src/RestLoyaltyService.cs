@@ -325,7 +325,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
             // A result code of 0 means success. Any other code throws, and nothing partial is
             // returned.
-            if (response.ResultCode != 0)
+            if (response.ResultCode != LoyaltyContract.ResponseCodes.OK)
                 throw new Exception("Failed to retrieve activation code");
 
             return response.ActivationCode;
@@ -347,7 +347,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
             var response = _jsonWebClient.MakeServiceRequest<LoyaltyContract.ActivateWebAccountResponse>(endpoint, request);
 
             // A result code of 0 means the account was activated. Any other code gives false.
-            return response.ResultCode == 0;
+            return response.ResultCode == LoyaltyContract.ResponseCodes.OK;
         }
 
         public InitiateLoyaltyEmailChangeResponse InitiateEmailChangeRequest(InitiateLoyaltyEmailChangeRequest request)
@@ -376,14 +376,14 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
             // Any non-zero code throws, so the Success below is only ever true when a response is
             // returned.
-            if (response.ResultCode != 0)
+            if (response.ResultCode != LoyaltyContract.ResponseCodes.OK)
             {
                 throw new Exception("Error generating activation code.");
             }
 
             return new InitiateLoyaltyEmailChangeResponse
             {
-                Success = response.ResultCode == 0,
+                Success = response.ResultCode == LoyaltyContract.ResponseCodes.OK,
                 VerificationCode = response.VerificationCode
             };
         }
@@ -401,7 +401,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
             var response = _jsonWebClient.MakeServiceRequest<LoyaltyContract.VerifyEmailChangeResponse>(endpoint, request);
 
             // A result code of 0 means the change was verified.
-            return response.ResultCode == 0;
+            return response.ResultCode == LoyaltyContract.ResponseCodes.OK;
         }
 
 		public IEnumerable<MemberTransaction> GetMemberTransactionHistory(string userSessionId)

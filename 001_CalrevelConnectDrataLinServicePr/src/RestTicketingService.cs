@@ -110,9 +110,9 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
           OrderPaymentResponse response = MakeTicketRequest<OrderPaymentResponse>(RestTicketingUri.OrderPayment,
                                                                                     request);
 
-          // This endpoint reports failure through ResponseCode rather than Result. Only the value
-          // 1 is treated as failure here; every other code returns normally.
-          if (response.ResponseCode == 1)
+          // This endpoint reports failure through ResponseCode rather than Result. Only
+          // UnexpectedError is treated as failure here; every other code returns normally.
+          if (response.ResponseCode == ResponseCodes.UnexpectedError)
           {
               throw new WebClientServiceFailedMethodException(RestTicketingUri.OrderPayment, response.ResponseCode);
           }

@@ -25,7 +25,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 
          // This response carries an int ResultCode, where 0 counts as success. Any other value is
          // cast to ResultCode only to format the exception message.
-         if (response.ResultCode != 0)
+         if (response.ResultCode != ResponseCodes.OK)
          {
             throw new WebClientServiceFailedMethodException(RestTransactionUri.Find, (ResultCode)response.ResultCode);
          }

@@ -156,7 +156,7 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy.PublicApiClients
             var response = _jsonWebClient.MakeServiceRequest<global::DrataLin.ServiceContracts.Loyalty.SignOutMemberResponse>(apiUri.ToString(), serviceRequest);
             // Zero is success. Any other code throws a general Exception without the code, so the
             // cause has to be found in the server log.
-            if (response.ResponseCode != 0)
+            if (response.ResponseCode != global::DrataLin.ServiceContracts.ResponseCodes.OK)
                 throw new Exception("Failed to sign-out of loyalty, check server log for error");
         }
 
