@@ -26,11 +26,11 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
         /// Member ID
         /// </param>
         /// <returns>
-        /// Searc results
+        /// Search results
         /// </returns>
         public GiftShopPurchase[] GetBookings(string memberId)
         {
-            // The second argument is passed as true for every lookup.
+            // The session date filter is omitted, so bookings are not limited to the last month.
             var response = this._restBookingService.GetBookings(memberId, true);
             // A single match takes precedence over the search results; when both are null the
             // result is an empty array rather than null.

@@ -4,8 +4,8 @@ namespace Calrevel.Connect.DrataLin.ServiceProxy
 {
    /// <summary>
    /// Order operations against the ticketing backend. In RestTicketingService, AddTickets and
-   /// TrySetSelectedSeats return failed responses, and the other calls throw
-   /// WebClientServiceFailedMethodException.
+   /// TrySetSelectedSeats return failed responses, OrderPayment throws only on UnexpectedError,
+   /// and the other calls throw WebClientServiceFailedMethodException.
    /// </summary>
    public interface IRestTicketingService
    {
