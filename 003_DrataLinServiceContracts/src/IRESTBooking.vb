@@ -1,5 +1,4 @@
 Imports System.ServiceModel
-Imports DrataLin.DataTypes.Common
 Imports System.ServiceModel.Web
 
 ''' <summary>

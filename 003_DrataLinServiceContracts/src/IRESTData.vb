@@ -1,6 +1,5 @@
 Imports System.ServiceModel
 Imports System.ServiceModel.Web
-Imports DrataLin.DataTypes.Common
 
 ''' <summary>
 ''' A trimmed down version of the data WCF service

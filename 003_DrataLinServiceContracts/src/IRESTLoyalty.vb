@@ -4,7 +4,6 @@ Imports System.ServiceModel
 Imports System.ServiceModel.Web
 Imports DrataLin.ServiceContracts.Loyalty
 Imports DrataLin.ServiceContracts.Data
-Imports DrataLin.DataTypes.Utility
 
 ''' <summary>
 ''' Interface for the Loyalty service

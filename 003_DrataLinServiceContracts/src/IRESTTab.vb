@@ -3,7 +3,6 @@ Imports System.ServiceModel
 Imports System.ServiceModel.Web
 Imports DrataLin.DataTypes
 Imports DrataLin.ServiceContracts.Data
-Imports DrataLin.ServiceContracts.Tabs
 
 ''' <summary>
 ''' Tab Service

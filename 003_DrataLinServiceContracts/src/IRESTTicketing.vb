@@ -1,7 +1,6 @@
 Imports DrataLin.DataTypes
 Imports System
 Imports System.ServiceModel
-Imports DrataLin.ServiceContracts.Order
 Imports DrataLin.ServiceContracts.Data
 Imports System.ServiceModel.Web
 

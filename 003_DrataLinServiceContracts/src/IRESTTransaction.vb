@@ -2,7 +2,6 @@ Imports DrataLin.DataTypes
 Imports System
 Imports System.ServiceModel
 Imports System.ServiceModel.Web
-Imports DrataLin.ServiceContracts.Transaction
 Imports DrataLin.ServiceContracts.Data
 
 ''' <summary>

@@ -1,10 +1,8 @@
 Imports DrataLin.DataTypes
 Imports System
 Imports System.ServiceModel
-Imports DrataLin.ServiceContracts.Utility
 Imports DrataLin.ServiceContracts.Data
 Imports System.ServiceModel.Web
-Imports DrataLin.ServiceContracts.Utility.OmniOne
 
 ''' <summary>
 ''' Interface for the Utility service
@@ -13,8 +11,7 @@ Imports DrataLin.ServiceContracts.Utility.OmniOne
 Public Interface IRESTUtility
 
     ''' <summary>
-    ''' The request and response types come from the Utility and Utility.OmniOne namespaces
-    ''' imported above.
+    ''' Validates an address and returns the matching addresses.
     ''' </summary>
     <OperationContract()> _
     <WebInvoke(UriTemplate:="address/validate", Method:="POST", ResponseFormat:=WebMessageFormat.Json, BodyStyle:=WebMessageBodyStyle.Bare)> _

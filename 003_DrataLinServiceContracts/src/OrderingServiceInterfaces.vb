@@ -1,7 +1,6 @@
 Imports DrataLin.DataTypes
 Imports System.Web.Services
 Imports System.Web.Services.Protocols
-Imports DrataLin.ServiceContracts.Utility.OmniOne
 Imports System.ServiceModel
 Imports DrataLin.ServiceContracts.Data
 Imports System.Xml.Serialization
