@@ -4,9 +4,9 @@ Imports DrataLin.DataTypes
 Friend Module RestUtilityUri
 
     ''' <summary>
-    ''' Relative route for address validation; callers use the constant under this spelling.
+    ''' Relative route for address validation.
     ''' </summary>
-    Public Const ValiateAddress As String = "address/validate"
+    Public Const ValidateAddress As String = "address/validate"
 
 End Module
 
