@@ -1,4 +1,0 @@
-Option Strict On
-Option Explicit On
-
-Imports System.Xml.Serialization
