@@ -12,7 +12,7 @@ Public Class WcMemberTypeAdapter
     ''' same five fields are copied in both directions.
     ''' </summary>
     Public Shared Function WCMembershipToSvcMembership(ByVal wcMembership As Calrevel.Loyalty.Interpreter.LoyaltyMembership) As LoyaltyMembership
-        Dim svcMembership As New LoyaltyMembership With
+        Return New LoyaltyMembership With
             {
                 .Id = wcMembership.Id,
                 .ClubId = wcMembership.ClubId,
@@ -20,14 +20,13 @@ Public Class WcMemberTypeAdapter
                 .ClubName = wcMembership.ClubName,
                 .ExpiryDate = wcMembership.ExpiryDate
             }
-        Return svcMembership
     End Function
     ''' <summary>
     ''' This is called once per element of Memberships, so a single Nothing entry there fails
     ''' the whole member conversion.
     ''' </summary>
     Public Shared Function SvcMembershipToWcMembership(ByVal svcMembership As LoyaltyMembership) As Calrevel.Loyalty.Interpreter.LoyaltyMembership
-        Dim membership As New Calrevel.Loyalty.Interpreter.LoyaltyMembership With
+        Return New Calrevel.Loyalty.Interpreter.LoyaltyMembership With
             {
                 .Id = svcMembership.Id,
                 .ClubId = svcMembership.ClubId,
@@ -35,11 +34,10 @@ Public Class WcMemberTypeAdapter
                 .ClubName = svcMembership.ClubName,
                 .ExpiryDate = svcMembership.ExpiryDate
             }
-        Return membership
     End Function
 
     Public Shared Function WCMemberBalanceToSvcMemberBalance(ByVal wcLoyaltyBal As Calrevel.Loyalty.Interpreter.BalanceType) As MemberBalance
-        Dim svcLoyaltyType As New MemberBalance
+        Dim svcLoyaltyBal As New MemberBalance
 
         ' Nothing maps to Nothing, so callers must check the result.
         If wcLoyaltyBal Is Nothing Then
@@ -47,20 +45,20 @@ Public Class WcMemberTypeAdapter
         End If
 
         With wcLoyaltyBal
-            svcLoyaltyType.BalanceTypeID = .BalanceTypeID
-            svcLoyaltyType.LifetimePointsBalanceDisplay = .LifetimePointsBalanceDisplay
-            svcLoyaltyType.Name = .Name
-            svcLoyaltyType.PointsRemaining = .PointsRemaining
-            svcLoyaltyType.Message = .Message
-            svcLoyaltyType.IsDefault = .IsDefault
-            svcLoyaltyType.RedemptionRate = .RedemptionRate
-            svcLoyaltyType.NameAlt = .NameAlt
+            svcLoyaltyBal.BalanceTypeID = .BalanceTypeID
+            svcLoyaltyBal.LifetimePointsBalanceDisplay = .LifetimePointsBalanceDisplay
+            svcLoyaltyBal.Name = .Name
+            svcLoyaltyBal.PointsRemaining = .PointsRemaining
+            svcLoyaltyBal.Message = .Message
+            svcLoyaltyBal.IsDefault = .IsDefault
+            svcLoyaltyBal.RedemptionRate = .RedemptionRate
+            svcLoyaltyBal.NameAlt = .NameAlt
             ' The private helper converts the translations and renames LanguageCode to
             ' LanguageTag.
-            svcLoyaltyType.NameTranslations = LoyaltyTranslationsToSvcTranslations(.NameTranslations)
+            svcLoyaltyBal.NameTranslations = LoyaltyTranslationsToSvcTranslations(.NameTranslations)
         End With
 
-        Return svcLoyaltyType
+        Return svcLoyaltyBal
     End Function
 
     ''' <summary>
