@@ -135,7 +135,7 @@ Public Class AddTicketsRequest
     ''' </summary>
     Public Function GetAllRequestedSessionIds() As IEnumerable(Of String)
         If MultiSessionTicketOrder.Any() Then
-            Return MultiSessionTicketOrder.[Select](Function(o) Convert.ToString(o.SessionId))
+            Return MultiSessionTicketOrder.Select(Function(o) Convert.ToString(o.SessionId))
         Else
             Return {SessionId}
         End If
