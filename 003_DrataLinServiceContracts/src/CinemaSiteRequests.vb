@@ -1,8 +1,8 @@
 Imports DrataLin.DataTypes
 
 ''' <summary>
-''' Every Optional property except OptionalBizDate defaults to empty, false or zero, so a
-''' request with nothing set still serializes.
+''' Every Optional property except OptionalBizDate and OptionalIncludeGiftStores defaults to
+''' empty, false or zero, so a request with nothing set still serializes.
 ''' </summary>
 <Xml.Serialization.XmlRoot([Namespace]:="http://calrevel.co.nz/services/DrataLin.ServiceContracts/1/", IsNullable:=False)> _
 Public Class GetCinemaListRequest

@@ -4,7 +4,7 @@ Imports System.ServiceModel
 Imports System.ServiceModel.Web
 
 ''' <summary>
-''' Both service interfaces share this XML namespace, and each SOAP action is that namespace
+''' The booking, data and loyalty services share this XML namespace, and each SOAP action is that namespace
 ''' plus the method name. MessageName names the operation in the WSDL and must be unique within
 ''' the service. Changing a namespace, an action or a MessageName changes the WSDL and breaks
 ''' existing clients. The binding claims WS-I Basic Profile 1.1 conformance and emits that

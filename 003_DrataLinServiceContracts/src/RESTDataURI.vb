@@ -1,6 +1,6 @@
 ''' <summary>
-''' These are Const, so callers compile the text in. After a change, rebuild every assembly that
-''' uses them.
+''' The data service's route templates, the same text as the UriTemplate values in IRESTData;
+''' keep the two in step.
 ''' </summary>
 Module RESTDataURI
 

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' These strings are the route names that client and service must agree on. Renaming a constant
-''' changes nothing for callers, but changing a string value changes the route they must use.
+''' changes nothing on the wire, but changing a string value changes the route callers must use.
 ''' </summary>
 Public Module RESTLoyaltyURI
 

@@ -44,10 +44,9 @@ End Class
 Public Class ResponseCodes
 
     Public Const OK As Integer = 0
-    '' <param name="MembershipError"> Session not validated or does not have membership for venue.</param>
     Public Const UnexpectedError As Integer = 1
     Public Const DBError As Integer = 2
-    Public Const MembershipError As Integer = 3
+    Public Const MembershipError As Integer = 3 'Session not validated or does not have membership for venue.
     Public Const InvalidRequestData As Integer = 4
     Public Const CinemaConnectError As Integer = 5
     Public Const LoyaltyConnectError As Integer = 6
@@ -112,7 +111,8 @@ Public Class ResponseCodes
     Public Const BookingFeeOverrideDisallowed As Integer = 65
     Public Const CompleteOrderWithoutPerformingPaymentDisallowed As Integer = 66
     ''' <summary>
-    ''' This is the highest code in use, so the next new code would be 68.
+    ''' This is the highest code here. ResultCode already gives 68 to LOYALTYMEMBERALREADYEXISTS,
+    ''' so the next new code would be 69.
     ''' </summary>
     Public Const SeatMapRequestedForSoldOutSession As Integer = 67
 End Class
@@ -171,7 +171,7 @@ End Class
 
 
 ''' <summary>
-''' This is Friend, so these path segments are not part of the public serialized contract.
+''' The tab service's route segments, the same text as the UriTemplate values in IRESTTab.
 ''' </summary>
 Friend Class RestTabUri
     Public Const CreateTab As String = "create"
